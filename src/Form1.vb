@@ -11,16 +11,16 @@ Public Class Form1
         End If
         ' Each checkbox starts checked from the designer. It is cleared only when a sample file
         ' already carries its "off" name, so the form reflects the last run.
-        If File.Exists("Field\Boss\a_bridge01.bm") Then
+        If File.Exists("field/Boss/a_bridge01.bm") Then
             CheckBox1.CheckState = CheckState.Unchecked
         End If
-        If File.Exists("Effect\Particle\Script\snow.part2") Then
+        If File.Exists("Effect/Particle/Script/snow.part2") Then
             CheckBox2.CheckState = CheckState.Unchecked
         End If
-        If File.Exists("image\Sinimage\Sound\Amulet.wa") Then
+        If File.Exists("image/Sinimage/Sound/Amulet.wa") Then
             CheckBox3.CheckState = CheckState.Unchecked
         End If
-        If File.Exists("wav\Ambient\icewind.wa") Then
+        If File.Exists("wav/Ambient/icewind.wa") Then
             CheckBox4.CheckState = CheckState.Unchecked
         End If
     End Sub
@@ -71,28 +71,28 @@ Public Class Form1
     Public Function TexON()
         ' 'field\ani' is only a marker that the tool is in the game folder. The renames run over
         ' every subfolder of 'field'.
-        If Directory.Exists("field\ani") Then
+        If Directory.Exists("field/ani") Then
             Rename("field", "*.bm", ".bmp")
             Rename("field", "*.tg", ".tga")
-        ElseIf Not Directory.Exists("field\ani") Then
+        ElseIf Not Directory.Exists("field/ani") Then
             MessageBox.Show("PristonTOOL failed to localize with 'field\ani' folder" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End If
     End Function
     Public Function TexOFF()
-        If Directory.Exists("field\ani") Then
+        If Directory.Exists("field/ani") Then
             Rename("field", "*.bmp", ".bm")
             Rename("field", "*.tga", ".tg")
-        ElseIf Not Directory.Exists("field\ani") Then
+        ElseIf Not Directory.Exists("field/ani") Then
             MessageBox.Show("PristonTOOL failed to localize with 'field\ani' folder" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End If
     End Function
 
     Public Function EFXSoundON()
-        If Directory.Exists("image\Sinimage\Sound") Then
-            Rename("image\Sinimage", "*.wa", ".wav")
-        ElseIf Not Directory.Exists("image\Sinimage\Sound") Then
+        If Directory.Exists("image/Sinimage/Sound") Then
+            Rename("image/Sinimage", "*.wa", ".wav")
+        ElseIf Not Directory.Exists("image/Sinimage/Sound") Then
             MessageBox.Show("PristonTOOL failed to localize with 'image\Sinimage\Sound' folder" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End If
@@ -101,12 +101,12 @@ Public Class Form1
                 If Directory.Exists("wav") Then
                     ' Reaches files in the subfolders of 'wav\Effects'. Files directly in
                     ' 'wav\Effects' are handled by the 'wav' pass in BGMSoundON/OFF.
-                    Rename("wav\Effects", "*.wa", ".wav")
-                    Rename("wav\Effects\Menu", "*.wa", ".wav")
-                    Rename("wav\Effects\monster", "*.wa", ".wav")
-                    Rename("wav\Effects\NPC", "*.wa", ".wav")
-                    Rename("wav\Effects\Player", "*.wa", ".wav")
-                    Rename("wav\Effects\Skill", "*.wa", ".wav")
+                    Rename("wav/Effects", "*.wa", ".wav")
+                    Rename("wav/Effects/Menu", "*.wa", ".wav")
+                    Rename("wav/Effects/monster", "*.wa", ".wav")
+                    Rename("wav/Effects/NPC", "*.wa", ".wav")
+                    Rename("wav/Effects/Player", "*.wa", ".wav")
+                    Rename("wav/Effects/Skill", "*.wa", ".wav")
                     ' Top-level files in 'wav' belong to the sound-effect toggle. The music toggle
                     ' only renames files in subfolders of 'wav'.
                     RenameDirectoryFiles("wav", "*.wa", ".wav")
@@ -117,19 +117,19 @@ Public Class Form1
     End Function
 
     Public Function EFXSoundOFF()
-        If Directory.Exists("image\Sinimage\Sound") Then
-            Rename("image\Sinimage", "*.wav", ".wa")
-        ElseIf Not Directory.Exists("image\Sinimage\Sound") Then
+        If Directory.Exists("image/Sinimage/Sound") Then
+            Rename("image/Sinimage", "*.wav", ".wa")
+        ElseIf Not Directory.Exists("image/Sinimage/Sound") Then
             MessageBox.Show("PristonTOOL failed to localize with 'image\Sinimage\Sound' folder" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End If
                 If Directory.Exists("wav") Then
-                    Rename("wav\Effects", "*.wav", ".wa")
-                    Rename("wav\Effects\Menu", "*.wav", ".wa")
-                    Rename("wav\Effects\monster", "*.wav", ".wa")
-                    Rename("wav\Effects\NPC", "*.wav", ".wa")
-                    Rename("wav\Effects\Player", "*.wav", ".wa")
-                    Rename("wav\Effects\Skill", "*.wav", ".wa")
+                    Rename("wav/Effects", "*.wav", ".wa")
+                    Rename("wav/Effects/Menu", "*.wav", ".wa")
+                    Rename("wav/Effects/monster", "*.wav", ".wa")
+                    Rename("wav/Effects/NPC", "*.wav", ".wa")
+                    Rename("wav/Effects/Player", "*.wav", ".wa")
+                    Rename("wav/Effects/Skill", "*.wav", ".wa")
                     RenameDirectoryFiles("wav", "*.wav", ".wa")
                 ElseIf Not Directory.Exists("wav") Then
                     MessageBox.Show("PristonTOOL failed to localize with 'wav' folder" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -143,35 +143,35 @@ Public Class Form1
             ' Form1_Load checks for CheckBox4.
             Rename("wav", "*.wav", ".wa")
             Rename("wav", "*.bgm", ".bg")
-            Rename("wav\Sod", "*.wav", ".wa")
-            Rename("wav\Sod", "*.bgm", ".bg")
+            Rename("wav/Sod", "*.wav", ".wa")
+            Rename("wav/Sod", "*.bgm", ".bg")
         ElseIf Not Directory.Exists("wav") Then
             MessageBox.Show("PristonTOOL failed to localize with 'wav' folder" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End If
-        RenameSpecificFile("StartImage\Opening\Intro.wav", "StartImage\Opening\Intro.wa")
-        RenameSpecificFile("StartImage\login\CharacterSelect.wav", "StartImage\login\CharacterSelect.wa")
+        RenameSpecificFile("StartImage/Opening/Intro.wav", "StartImage/Opening/Intro.wa")
+        RenameSpecificFile("StartImage/login/CharacterSelect.wav", "StartImage/login/CharacterSelect.wa")
     End Function
     Public Function BGMSoundON()
         If Directory.Exists("wav") Then
             Rename("wav", "*.wa", ".wav")
             Rename("wav", "*.bg", ".bgm")
-            Rename("wav\Sod", "*.wa", ".wav")
-            Rename("wav\Sod", "*.bg", ".bgm")
+            Rename("wav/Sod", "*.wa", ".wav")
+            Rename("wav/Sod", "*.bg", ".bgm")
         ElseIf Not Directory.Exists("wav") Then
             MessageBox.Show("PristonTOOL failed to localize with PsTale!" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End If
-        RenameSpecificFile("StartImage\Opening\Intro.wa", "StartImage\Opening\Intro.wav")
-        RenameSpecificFile("StartImage\login\CharacterSelect.wa", "StartImage\login\CharacterSelect.wav")
+        RenameSpecificFile("StartImage/Opening/Intro.wa", "StartImage/Opening/Intro.wav")
+        RenameSpecificFile("StartImage/login/CharacterSelect.wa", "StartImage/login/CharacterSelect.wav")
     End Function
 
     Public Function SnowON()
         ' "snow.part2" is the off name. Renaming it back to "snow.part" turns the effect on.
-        RenameSpecificFile("Effect\Particle\Script\snow.part2", "Effect\Particle\Script\snow.part")
+        RenameSpecificFile("Effect/Particle/Script/snow.part2", "Effect/Particle/Script/snow.part")
     End Function
     Public Function SnowOFF()
-        RenameSpecificFile("Effect\Particle\Script\snow.part", "Effect\Particle\Script\snow.part2")
+        RenameSpecificFile("Effect/Particle/Script/snow.part", "Effect/Particle/Script/snow.part2")
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
