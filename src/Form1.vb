@@ -95,6 +95,7 @@ Public Class Form1
         ElseIf Not Directory.Exists("image/Sinimage/Sound") Then
             MessageBox.Show("PristonTOOL failed to localize with 'image\Sinimage\Sound' folder" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
+            Exit Function
         End If
                 ' Only 'wav' itself is checked. Each 'wav\Effects' subfolder named below must also
                 ' exist, or Rename throws.
@@ -122,6 +123,7 @@ Public Class Form1
         ElseIf Not Directory.Exists("image/Sinimage/Sound") Then
             MessageBox.Show("PristonTOOL failed to localize with 'image\Sinimage\Sound' folder" & Chr(13) & Chr(10) & "Please verify PristonTOOL is in the correct directory!", "PristonTOOL - ERROR", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
+            Exit Function
         End If
                 If Directory.Exists("wav") Then
                     Rename("wav/Effects", "*.wav", ".wa")
@@ -176,12 +178,13 @@ Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         MessageBox.Show("PristonTOOL will now attempt the selected changes." & Chr(13) & Chr(10) & "This may take a few minutes, please be patient!", "PristonTOOL", MessageBoxButtons.OK, MessageBoxIcon.Information)
-        ' Every option is applied on each click, either on or off, in this fixed order.
+        ' Every option is applied on each click, either on or off, in this fixed order, until one closes the form.
         If CheckBox1.Checked Then
             TexON()
         ElseIf Not CheckBox1.Checked Then
             TexOFF()
         End If
+        If IsDisposed Then Exit Sub
 
         If CheckBox2.Checked Then
             SnowON()
@@ -194,12 +197,14 @@ Public Class Form1
         ElseIf Not CheckBox3.Checked Then
             EFXSoundOFF()
         End If
+        If IsDisposed Then Exit Sub
 
         If CheckBox4.Checked Then
             BGMSoundON()
         ElseIf Not CheckBox4.Checked Then
             BGMSoundOFF()
         End If
+        If IsDisposed Then Exit Sub
 
         MessageBox.Show("Successfully Completed!", "PristonTOOL", MessageBoxButtons.OK, MessageBoxIcon.Information)
 

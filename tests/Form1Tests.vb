@@ -94,4 +94,25 @@ Public Class Form1Tests
         AssertFiles("Effect/Particle/Script/snow.part2")
         Assert.False(File.Exists("Effect/Particle/Script/snow.part"))
     End Sub
+
+    <Fact>
+    Public Sub AMissingFolderStopsActivateAtItsError()
+        Directory.Delete("image/Sinimage/Sound", True)
+        Dim captions As New List(Of String)
+        Using shown As New Form1(), boxCloser As New Timer With {.Interval = 100}
+            AddHandler boxCloser.Tick, Sub()
+                                           For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f IsNot shown).ToArray()
+                                               captions.Add(box.Text)
+                                               box.Close()
+                                           Next
+                                       End Sub
+            shown.Show()
+            shown.CheckBox3.Checked = False
+            shown.CheckBox4.Checked = False
+            boxCloser.Start()
+            shown.Button1.PerformClick()
+        End Using
+        Assert.Equal({"PristonTOOL", "PristonTOOL - ERROR"}, captions)
+        AssertFiles("wav/Effects/monster/roar.wav", "wav/Ambient/icewind.wav")
+    End Sub
 End Class
