@@ -58,11 +58,11 @@ Public Class Form1
     ''' error.
     ''' </summary>
     Public Function RenameSpecificFile(ByVal filePath As String, ByVal newFilePath As String)
-        If File.Exists(filePath) = True Then
-            If File.Exists(newFilePath) = True Then
+        If File.Exists(filePath) Then
+            If File.Exists(newFilePath) Then
                 File.Delete(newFilePath)
             End If
-            If File.Exists(newFilePath) = False Then
+            If Not File.Exists(newFilePath) Then
                 File.Move(filePath, newFilePath)
             End If
         End If
